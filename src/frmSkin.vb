@@ -1,0 +1,158 @@
+Option Strict Off
+Option Explicit On
+''' <summary>
+''' Reads the saved skin and writes the user's choice to Setting.ini under key SkinFile in section
+''' Skin.
+''' </summary>
+Public Class frmSkin
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+    End Sub
+
+    Private Sub frmSkin_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim sSkinFile As String
+        Dim strFile As String
+        Dim bHasFile As Boolean
+        Dim SkinFile As String
+        Dim Temp As String
+        Dim Ext As String
+        Dim Def As Object
+        Dim SettingFile As Object
+
+        Temp = "Skin"
+        Ext = "SkinFile"
+        Def = ""
+        SettingFile = System.Windows.Forms.Application.StartupPath & "\Setting.ini"
+
+        ' The value is a path relative to StartupPath, such as Skins\Xpblue.skf; it is empty when
+        ' the key is absent.
+        sSkinFile = ReadINI(Temp, Ext, Def, SettingFile) 'Skins\Xpblue.ini
+
+        bHasFile = False
+        Call LoadCaption()
+
+        Try
+            ' Only file names are listed, so the Skins folder prefix is added back when saving.
+            For Each strFile In System.IO.Directory.GetFiles(System.Windows.Forms.Application.StartupPath & "\Skins", "*.skf")
+                ComboBox1.Items.Add(System.IO.Path.GetFileName(strFile))
+            Next
+            ' The saved skin counts only if its file still exists; otherwise the form opens in
+            ' no-skin mode.
+            If Trim(sSkinFile) <> "" Then
+                SkinFile = System.Windows.Forms.Application.StartupPath & "\" & sSkinFile
+                If FileExists(SkinFile) Then
+                    bHasFile = True
+                End If
+            End If
+            ' Checking RadioButtonSkin raises CheckedChanged, which enables the combo. Checking
+            ' the other option does not raise it, so the combo is disabled explicitly.
+            If bHasFile Then
+                RadioButtonSkin.Checked = True
+                ComboBox1.Text = System.IO.Path.GetFileName(SkinFile)
+            Else
+                RadioButtonNoSkin.Checked = True
+                ComboBox1.Enabled = False
+            End If
+        Catch exp As System.Exception
+        Finally
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The combo is usable only while the skin option is checked.
+    ''' </summary>
+    Private Sub RadioButtonSkin_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButtonSkin.CheckedChanged
+        If RadioButtonSkin.Checked Then
+            ComboBox1.Enabled = True
+        Else
+            ComboBox1.Enabled = False
+        End If
+    End Sub
+
+    Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        Dim sSkinFile As String
+        Dim Temp As String
+        Dim Ext As String
+        Dim Def As String
+        Dim SettingFile As Object
+
+        Try
+            sSkinFile = ""
+            If RadioButtonSkin.Checked Then
+                If Trim(ComboBox1.Text) = "" Then
+                    MsgBox("Please select a program skin before proceed.", MsgBoxStyle.Critical)
+                    ' Leaving here writes nothing to Setting.ini.
+                    Exit Sub
+                End If
+                sSkinFile = ComboBox1.Text
+            End If
+            Temp = "Skin"
+            Ext = "SkinFile"
+            ' Choosing Xpblue.skf writes Skins\Xpblue.skf. Choosing no skin writes Skins\ with no
+            ' file name.
+            Def = "Skins\" & sSkinFile
+            SettingFile = System.Windows.Forms.Application.StartupPath & "\Setting.ini"
+
+            Call WriteINI(Temp, Ext, Def, SettingFile)
+
+            MsgBox(LoadAString(602), MsgBoxStyle.Information) '"Please restart MelsaNor to apply the new program skin"
+            Me.Close()
+
+        Catch exp As System.Exception
+        Finally
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' A blank localized string keeps the designer text.
+    ''' </summary>
+    Private Sub LoadCaption()
+        'program skin  //g1
+        If Trim(loadastring(597)) <> "" Then
+            Me.Text = loadastring(597)
+        End If
+
+        'do not use skin  //g1
+        If Trim(loadastring(600)) <> "" Then
+            RadioButtonNoSkin.Text = loadastring(600)
+        End If
+        'use skin    //g1
+        If Trim(loadastring(601)) <> "" Then
+            RadioButtonSkin.Text = loadastring(601)
+        End If
+        'ok  //g1
+        If Trim(loadastring(544)) <> "" Then
+            cmdOK.Text = loadastring(544)
+        End If
+        'cancel  //g1
+        If Trim(loadastring(545)) <> "" Then
+            cmdCancel.Text = loadastring(545)
+        End If
+
+
+        Select Case szLangid
+            Case "0804", "0404" 'chinese
+                RadioButtonNoSkin.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_9, FontStyle.Regular)    'caption font in Traditional Chinese
+                RadioButtonSkin.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_9, FontStyle.Regular)    'caption font in Traditional Chinese
+
+                cmdCancel.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_9, FontStyle.Regular)    'caption font in Traditional Chinese
+                cmdOK.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_9, FontStyle.Regular)    'caption font in Traditional Chinese
+
+            Case Else
+                RadioButtonNoSkin.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_8, FontStyle.Regular)
+                RadioButtonSkin.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_8, FontStyle.Regular)
+
+                cmdCancel.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_8, FontStyle.Regular)
+                cmdOK.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_8, FontStyle.Regular)
+        End Select
+    End Sub
+    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+        Me.Close()
+    End Sub
+
+End Class
