@@ -212,8 +212,8 @@ Public Class frmUninstall
                 LoadPcVerXML()
                 LoadPrograms()
 
-                If Trim(LoadAString(615)) <> "" Then
-                    Mymsg = LoadAString(615)
+                If Trim(LoadAString(618)) <> "" Then
+                    Mymsg = LoadAString(618)
                 Else
                     Mymsg = "Uninstall completed."
                 End If
