@@ -16,8 +16,9 @@ Public Class IniFile
     ''' </summary>
     Public Function GetString(ByVal Section As String, ByVal Key As String, ByVal DefaultValue As String) As String
         Dim szSection As String = ""
-        If Not FileExists(m_FileName) Then Return DefaultValue
-        For Each szLine As String In File.ReadAllLines(m_FileName)
+        Dim Lines() As String = ReadLines()
+        If Lines Is Nothing Then Return DefaultValue
+        For Each szLine As String In Lines
             szLine = Trim(szLine)
             If Left(szLine, 1) = "[" And Right(szLine, 1) = "]" Then
                 szSection = Trim(Mid(szLine, 2, Len(szLine) - 2))
@@ -36,13 +37,14 @@ Public Class IniFile
     ''' throws.
     ''' </summary>
     Public Sub WriteString(ByVal Section As String, ByVal Key As String, ByVal Value As String)
+        Dim FileLines() As String = ReadLines()
         Dim Lines As New List(Of String)
         Dim szSection As String = ""
         Dim szLine As String
         Dim intInsert As Integer = -1
         Dim i As Integer
 
-        If FileExists(m_FileName) Then Lines.AddRange(File.ReadAllLines(m_FileName))
+        If FileLines IsNot Nothing Then Lines.AddRange(FileLines)
         For i = 0 To Lines.Count - 1
             szLine = Trim(Lines(i))
             If Left(szLine, 1) = "[" And Right(szLine, 1) = "]" Then
@@ -51,7 +53,7 @@ Public Class IniFile
             ElseIf StrComp(szSection, Section, CompareMethod.Text) = 0 And szLine <> "" Then
                 If InStr(szLine, "=") > 0 AndAlso StrComp(Trim(Left(szLine, InStr(szLine, "=") - 1)), Key, CompareMethod.Text) = 0 Then
                     Lines(i) = Key & "=" & Value
-                    File.WriteAllLines(m_FileName, Lines.ToArray)
+                    WriteLines(Lines, FileLines IsNot Nothing)
                     Exit Sub
                 End If
                 intInsert = i + 1
@@ -63,7 +65,34 @@ Public Class IniFile
             Lines.Add("[" & Section & "]")
             Lines.Add(Key & "=" & Value)
         End If
-        File.WriteAllLines(m_FileName, Lines.ToArray)
+        WriteLines(Lines, FileLines IsNot Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Gives Nothing where the file or its folder is missing. Opening the file, unlike asking
+    ''' whether it exists, finds it under MONO_IOMAP whatever the case of its name.
+    ''' </summary>
+    Private Function ReadLines() As String()
+        Try
+            Return File.ReadAllLines(m_FileName)
+        Catch ex As FileNotFoundException
+            Return Nothing
+        Catch ex As DirectoryNotFoundException
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' An existing file is opened and emptied rather than created again, so that under MONO_IOMAP
+    ''' a name that differs from it only in case still reaches it.
+    ''' </summary>
+    Private Sub WriteLines(ByVal Lines As List(Of String), ByVal bExists As Boolean)
+        Using sw As New StreamWriter(New FileStream(m_FileName, IIf(bExists, FileMode.Open, FileMode.CreateNew), FileAccess.Write))
+            sw.BaseStream.SetLength(0)
+            For Each szLine As String In Lines
+                sw.WriteLine(szLine)
+            Next
+        End Using
     End Sub
 
 End Class

@@ -44,7 +44,8 @@ Public Class frmMain
 
         If ListView1.SelectedItems.Count < 1 Then Exit Sub
         intCnt = ListView1.SelectedItems(0).Index + 1
-        If Trim(l_ProgramFullPath(intCnt)) <> "" Then
+        ' String.Trim also drops the line break that a saved catalog leaves in an empty element.
+        If l_ProgramFullPath(intCnt).Trim() <> "" Then
             FileExecute(l_ProgramFullPath(intCnt))
         Else
             FileExecute(CurrDriveLetter & l_ProgramPath(intCnt))
@@ -80,7 +81,13 @@ Public Class frmMain
     Private Sub cmdUninstall_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUninstall.Click
         Dim frm As New frmUninstall
         frm.ShowDialog(Me)
-        LoadPrograms()
+        ' Uninstall all ends the program with Application.Exit inside the dialog. Under Mono the
+        ' dialog's own loop takes that quit, so it is asked again for the loop of Sub Main.
+        If Me.IsDisposed Then
+            Application.Exit()
+        Else
+            LoadPrograms()
+        End If
     End Sub
 
     ''' <summary>

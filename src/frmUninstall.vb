@@ -272,5 +272,8 @@ Public Class frmUninstall
 
     End Sub
 
+    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+        Me.Close()
+    End Sub
 
 End Class

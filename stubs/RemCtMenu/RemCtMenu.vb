@@ -5,7 +5,9 @@
 Module RemCtMenu
 
     Sub Main(ByVal args() As String)
-        IO.File.AppendAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RemCtMenu.log"), _
+        ' The launcher starts it by a path joined with a backslash, which is no separator under Mono.
+        Dim szExe As String = Reflection.Assembly.GetEntryAssembly().Location.Replace("\"c, IO.Path.DirectorySeparatorChar)
+        IO.File.AppendAllText(IO.Path.Combine(IO.Path.GetDirectoryName(szExe), "RemCtMenu.log"), _
                               Now & " " & String.Join(" ", args) & Environment.NewLine)
     End Sub
 
