@@ -58,11 +58,13 @@ Module ModGeneral
             szUserName = ReadINI("OwnerInfo", "Name", "", System.AppDomain.CurrentDomain.BaseDirectory & "OwnerInfo.ini")
 
             ' Refresh paints the progress form now, because no message loop runs until
-            ' Application.Run.
+            ' Application.Run. Under Mono the window must first be shown by the X server, which
+            ' DoEvents lets happen.
             With frmProgress
                 .TopMost = True
                 .Show()
                 .Refresh()
+                Application.DoEvents()
             End With
 
             Dim frmMain As New frmMain
