@@ -24,7 +24,7 @@ Public MustInherit Class HostFiles
 
     ''' <summary>Copies a file that the build puts beside the tests into Host.</summary>
     Protected Sub PutBuilt(ByVal FileName As String)
-        Put(FileName)
+        Later(FileName)
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, FileName), Path.Combine(Host, FileName), True)
     End Sub
 
