@@ -87,6 +87,7 @@ Public Class Dialogs
     Implements IDisposable
 
     Public ReadOnly Seen As New List(Of String)
+    Public ReadOnly Windows As New List(Of Form)
     Private ReadOnly Answers As Queue(Of String)
     Private WithEvents Ticker As New Timer With {.Interval = 100}
 
@@ -100,6 +101,7 @@ Public Class Dialogs
             If frm.Visible AndAlso frm.Modal Then
                 Dim fText As FieldInfo = frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Seen.Add(If(fText Is Nothing, frm.GetType().Name, CStr(fText.GetValue(frm))))
+                Windows.Add(frm)
                 Dim szAnswer As String = If(Answers.Count > 0, Answers.Dequeue(), "OK")
                 Dim cmd As Button = Buttons(frm).FirstOrDefault(Function(b) b.Text = szAnswer)
                 If cmd Is Nothing Then frm.Close() Else cmd.PerformClick()

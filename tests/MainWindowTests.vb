@@ -21,6 +21,8 @@ Public Class MainWindowTests
             frm.cmdSkin.PerformClick()
             frm.cmdUninstall.PerformClick()
             Assert.Equal({"frmBackup", "frmChkReq", "frmSkin", "frmUninstall"}, dlg.Seen)
+            ' Under Mono the finalizer of a window left undisposed ends the program.
+            Assert.True(dlg.Windows.All(Function(w) w.IsDisposed))
             frm.Close()
         End Using
         TakeQuit()
