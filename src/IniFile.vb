@@ -22,10 +22,8 @@ Public Class IniFile
             szLine = Trim(szLine)
             If Left(szLine, 1) = "[" And Right(szLine, 1) = "]" Then
                 szSection = Trim(Mid(szLine, 2, Len(szLine) - 2))
-            ElseIf StrComp(szSection, Section, CompareMethod.Text) = 0 And InStr(szLine, "=") > 0 Then
-                If StrComp(Trim(Left(szLine, InStr(szLine, "=") - 1)), Key, CompareMethod.Text) = 0 Then
-                    Return Trim(Mid(szLine, InStr(szLine, "=") + 1))
-                End If
+            ElseIf StrComp(szSection, Section, CompareMethod.Text) = 0 AndAlso IsKey(szLine, Key) Then
+                Return Trim(Mid(szLine, InStr(szLine, "=") + 1))
             End If
         Next
         Return DefaultValue
@@ -51,7 +49,7 @@ Public Class IniFile
                 szSection = Trim(Mid(szLine, 2, Len(szLine) - 2))
                 If StrComp(szSection, Section, CompareMethod.Text) = 0 Then intInsert = i + 1
             ElseIf StrComp(szSection, Section, CompareMethod.Text) = 0 And szLine <> "" Then
-                If InStr(szLine, "=") > 0 AndAlso StrComp(Trim(Left(szLine, InStr(szLine, "=") - 1)), Key, CompareMethod.Text) = 0 Then
+                If IsKey(szLine, Key) Then
                     Lines(i) = Key & "=" & Value
                     WriteLines(Lines, FileLines IsNot Nothing)
                     Exit Sub
@@ -67,6 +65,13 @@ Public Class IniFile
         End If
         WriteLines(Lines, FileLines IsNot Nothing)
     End Sub
+
+    ''' <summary>
+    ''' True where the line sets Key, whatever the case of its name.
+    ''' </summary>
+    Private Shared Function IsKey(ByVal szLine As String, ByVal Key As String) As Boolean
+        Return InStr(szLine, "=") > 0 AndAlso StrComp(Trim(Left(szLine, InStr(szLine, "=") - 1)), Key, CompareMethod.Text) = 0
+    End Function
 
     ''' <summary>
     ''' Gives Nothing where the file or its folder is missing. Opening the file, unlike asking

@@ -64,31 +64,29 @@ Public Class frmMain
     ''' Each tool window is disposed once closed: under Mono one left to the finalizer tears down
     ''' its controls on that thread and ends the program.
     ''' </summary>
-    Private Sub cmdBackup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBackup.Click
-        Using frm As New frmBackup
+    Private Sub ShowTool(ByVal frm As Form)
+        Using frm
             frm.ShowDialog(Me)
         End Using
+    End Sub
+
+    Private Sub cmdBackup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBackup.Click
+        ShowTool(New frmBackup)
     End Sub
 
     Private Sub cmdChkReq_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdChkReq.Click
-        Using frm As New frmChkReq
-            frm.ShowDialog(Me)
-        End Using
+        ShowTool(New frmChkReq)
     End Sub
 
     Private Sub cmdSkin_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSkin.Click
-        Using frm As New frmSkin
-            frm.ShowDialog(Me)
-        End Using
+        ShowTool(New frmSkin)
     End Sub
 
     ''' <summary>
     ''' frmUninstall reloads the catalog arrays, so the list is rebuilt from them when it closes.
     ''' </summary>
     Private Sub cmdUninstall_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUninstall.Click
-        Using frm As New frmUninstall
-            frm.ShowDialog(Me)
-        End Using
+        ShowTool(New frmUninstall)
         ' Uninstall all ends the program with Application.Exit inside the dialog. Under Mono the
         ' dialog's own loop takes that quit, so it is asked again for the loop of Sub Main.
         If Me.IsDisposed Then
