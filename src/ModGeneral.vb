@@ -77,10 +77,11 @@ Module ModGeneral
             Application.Run() ' processes Windows messages
 
         Catch ex As Exception
-            ' A startup exception releases the library and closes the progress form without
-            ' showing any message.
+            ' A startup exception releases the library, closes the progress form and shows its
+            ' message.
             KillLibraryA()
             frmProgress.Close()
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
         End Try
 
     End Sub
@@ -120,7 +121,7 @@ Module ModGeneral
 
         szModData = Trim(szData)
         'convert \r\n to xml tag for parsing later
-        szModData = Replace(szData, vbCrLf, "<NextLine>")
+        szModData = Replace(szModData, vbCrLf, "<NextLine>")
 
         FilterString = Replace(szModData, Chr(34), Chr(34) & Chr(34))
 

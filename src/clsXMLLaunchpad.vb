@@ -163,11 +163,11 @@ Public Class clsXMLLaunchpad
         If Not (oNode Is Nothing) Then
           If (LCase(Trim(oNode.Attributes("Name").Value)) = LCase(Trim(ProgramName))) Then
             XmlSelected.ProgramName = oNode.Attributes("Name").Value
-            ' InnerXml returns the escaped form, so a path stored as "a&b" comes back as
-            ' "a&amp;b".
-            XmlSelected.ProgramPath = oNode.SelectSingleNode("ProgramPath").InnerXml
-            XmlSelected.AutoLaunch = oNode.SelectSingleNode("AutoLaunch").InnerXml
-            XmlSelected.ProgramFullPath = oNode.SelectSingleNode("ProgramFullPath").InnerXml
+            ' InnerText returns the stored value, so a path stored as "a&amp;b" comes back as
+            ' "a&b".
+            XmlSelected.ProgramPath = oNode.SelectSingleNode("ProgramPath").InnerText
+            XmlSelected.AutoLaunch = oNode.SelectSingleNode("AutoLaunch").InnerText
+            XmlSelected.ProgramFullPath = oNode.SelectSingleNode("ProgramFullPath").InnerText
             Exit For
           End If
         End If
@@ -204,9 +204,9 @@ Public Class clsXMLLaunchpad
           ReDim Preserve l_NeedProcessFlag(l_ProgramPos)
           l_ProgramName(l_ProgramPos) = oNode.Attributes("Name").Value
           ' Only the path is trimmed; the other three values are kept as stored.
-          l_ProgramPath(l_ProgramPos) = Trim(oNode.SelectSingleNode("ProgramPath").InnerXml)
-          l_ProgramAuto(l_ProgramPos) = (oNode.SelectSingleNode("AutoLaunch").InnerXml)
-          l_ProgramFullPath(l_ProgramPos) = (oNode.SelectSingleNode("ProgramFullPath").InnerXml)
+          l_ProgramPath(l_ProgramPos) = Trim(oNode.SelectSingleNode("ProgramPath").InnerText)
+          l_ProgramAuto(l_ProgramPos) = (oNode.SelectSingleNode("AutoLaunch").InnerText)
+          l_ProgramFullPath(l_ProgramPos) = (oNode.SelectSingleNode("ProgramFullPath").InnerText)
           l_NeedProcessFlag(l_ProgramPos) = 0
         End If
       Next

@@ -89,7 +89,8 @@ Public Class frmBackup
     End Sub
 
     Private Sub cmdBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBackup.Click
-        On Error Resume Next
+        ' A failed copy is reported, and neither logged nor told as completed.
+        On Error GoTo Error_Handling
         Dim FolderName, FileTitle, File1 As String
         Dim sw As System.IO.StreamWriter
         File1 = ModGeneral.CurrDriveLetter & ModGeneral.CurrProgFolder
@@ -132,6 +133,10 @@ Public Class frmBackup
             End If
             MsgBox(LoadAString(586), MsgBoxStyle.Information, LoadAString(200))
         End If
+        Exit Sub
+Error_Handling:
+        GroupBox1.Visible = False
+        MsgBox(Err.Description, MsgBoxStyle.Critical, "Error")
     End Sub
 
     Private Sub BrowseClick()

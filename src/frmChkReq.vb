@@ -150,12 +150,12 @@ Public Class frmChkReq
     Private Sub LoadCaption()
         ' Load Caption
         On Error Resume Next
-        If Trim(LoadAString(576)) <> "" Then Me.Text = LoadAString(559)
+        If Trim(LoadAString(559)) <> "" Then Me.Text = LoadAString(559)
         If Trim(LoadAString(588)) <> "" Then lbDrive.Text = LoadAString(588)
         If Trim(LoadAString(561)) <> "" Then cmdCheck.Text = LoadAString(561)
         If Trim(LoadAString(545)) <> "" Then cmdCancel.Text = LoadAString(545)
-        If Trim(LoadAString(583)) <> "" Then ListView1.Columns.Item(1).Text = LoadAString(589)
-        If Trim(LoadAString(584)) <> "" Then ListView1.Columns.Item(2).Text = LoadAString(590)
+        If Trim(LoadAString(589)) <> "" Then ListView1.Columns.Item(1).Text = LoadAString(589)
+        If Trim(LoadAString(590)) <> "" Then ListView1.Columns.Item(2).Text = LoadAString(590)
 
         Select Case szLangid
             Case "0804", "0404"

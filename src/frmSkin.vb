@@ -58,6 +58,9 @@ Public Class frmSkin
                 ComboBox1.Enabled = False
             End If
         Catch exp As System.Exception
+            ' Without a Skins folder the form opens in no-skin mode.
+            RadioButtonNoSkin.Checked = True
+            ComboBox1.Enabled = False
         Finally
         End Try
     End Sub

@@ -153,13 +153,14 @@ Public Class frmUninstall
                                 Try
                                     blnExist = False
                                     ' FileExists is only called with a non-blank path. When the
-                                    ' full path names an existing file, the folder is kept and
-                                    ' only the catalog entry is removed.
+                                    ' full path names an existing file, or the program path is
+                                    ' blank and so names the drive itself, no folder is deleted
+                                    ' and only the catalog entry is removed.
                                     If Trim(l_ProgramFullPath(j)) <> "" Then
                                         If FileExists(l_ProgramFullPath(j)) Then blnExist = True
                                     End If
 
-                                    If blnExist = True Then
+                                    If blnExist = True Or Trim(Replace(l_ProgramPath(j), "\", "")) = "" Then
                                     Else
 
                                         ' The program path is relative to the drive root, e.g. E:\
@@ -223,10 +224,10 @@ Public Class frmUninstall
             Me.Cursor = Cursors.Default
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         Finally
             ' This resets the cursor on every exit, including the Exit Sub paths. An exception
-            ' outside the per-program handler ends the click without a message.
+            ' outside the per-program handler ends the click with its message.
             Me.Cursor = Cursors.Default
         End Try
 

@@ -19,8 +19,16 @@ Public Class BackupTests
         Put("MelsaNorProgram/Notes/a.txt", "notes")
         PutBuilt("MelsaNor Launchpad.exe")
         Try
-            Using frm As frmBackup = Open(), dlg As New Dialogs("OK", "OK")
+            Using frm As frmBackup = Open(), dlg As New Dialogs()
                 frm.FolderBrowserDialog1.SelectedPath = szTarget
+                ' A file in the way of the dated folder fails the copy: it is not told as
+                ' completed, nor logged.
+                File.WriteAllText(szBackup, "")
+                frm.cmdBackup.PerformClick()
+                Assert.NotEqual("Backup completed.", dlg.Seen.Last())
+                Assert.False(File.Exists(Path.Combine(Host, "BackHist.dat")))
+
+                File.Delete(szBackup)
                 frm.cmdBackup.PerformClick()
                 Assert.Equal("Backup completed.", dlg.Seen.Last())
             End Using

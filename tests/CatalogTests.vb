@@ -36,19 +36,19 @@ Public Class CatalogTests
 
     <Fact>
     Public Sub LoadPcVerXML_FillsTheArraysWithFolderPathsAndRewriteXMLWritesThemBack()
-        Put("MelsaNorProgram/ProgramInit.xml", Catalog({"Notes", "Apps\Notes", ""}, {"Paint", "Apps\Paint\", ""}))
+        Put("MelsaNorProgram/ProgramInit.xml", Catalog({"Notes", "Apps\Tom &amp; Jerry", ""}, {"Paint", "Apps\Paint\", ""}))
         CurrDriveLetter = Host & "\"
         CurrProgFolder = "\MelsaNorProgram"
 
         LoadPcVerXML()
         Assert.Equal(2, l_ProgramPos)
-        Assert.Equal({"Apps\Notes\", "Apps\Paint\"}, l_ProgramPath.Skip(1))
+        Assert.Equal({"Apps\Tom & Jerry\", "Apps\Paint\"}, l_ProgramPath.Skip(1))
 
         l_ProgramPath(2) = "Apps\Moved\"
         RewriteXML()
         LoadPcVerXML()
         Assert.Equal({"Notes", "Paint"}, l_ProgramName.Skip(1))
-        Assert.Equal("Apps\Moved\", l_ProgramPath(2))
+        Assert.Equal({"Apps\Tom & Jerry\", "Apps\Moved\"}, l_ProgramPath.Skip(1))
     End Sub
 
     <Fact>
