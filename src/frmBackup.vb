@@ -217,21 +217,21 @@ Error_Handling:
         ' These two language ids get 9 point fonts and all others get 8.
         Select Case szLangid
             Case "0804", "0404" 'chinese
-                lbDesc.Font = New Font("Tahoma", 9, FontStyle.Bold)
-                lbBackupHistory.Font = New Font("Tahoma", 9, FontStyle.Bold)
-                lbBrowse.Font = New Font("Tahoma", 9)
-                cmdBackup.Font = New Font("Tahoma", 9)
-                cmdBackHistory.Font = New Font("Tahoma", 9)
-                cmdBrowse.Font = New Font("Tahoma", 9)
-                cmdCancel.Font = New Font("Tahoma", 9)
+                lbDesc.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_9, FontStyle.Bold)
+                lbBackupHistory.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_9, FontStyle.Bold)
+                lbBrowse.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_9)
+                cmdBackup.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_9)
+                cmdBackHistory.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_9)
+                cmdBrowse.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_9)
+                cmdCancel.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_9)
             Case Else
-                lbDesc.Font = New Font("Tahoma", 8, FontStyle.Bold)
-                lbBackupHistory.Font = New Font("Tahoma", 8, FontStyle.Bold)
-                lbBrowse.Font = New Font("Tahoma", 8)
-                cmdBackup.Font = New Font("Tahoma", 8)
-                cmdBackHistory.Font = New Font("Tahoma", 8)
-                cmdBrowse.Font = New Font("Tahoma", 8)
-                cmdCancel.Font = New Font("Tahoma", 8)
+                lbDesc.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_8, FontStyle.Bold)
+                lbBackupHistory.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_8, FontStyle.Bold)
+                lbBrowse.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_8)
+                cmdBackup.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_8)
+                cmdBackHistory.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_8)
+                cmdBrowse.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_8)
+                cmdCancel.Font = New Font(DEFAULT_FONT, DEFAULT_FONTSIZE_8)
         End Select
 
     End Sub

@@ -159,13 +159,13 @@ Public Class frmChkReq
 
         Select Case szLangid
             Case "0804", "0404"
-                lbDrive.Font = New System.Drawing.Font("Tahoma", 9)
-                cmdCheck.Font = New System.Drawing.Font("Tahoma", 9)
-                cmdCancel.Font = New System.Drawing.Font("Tahoma", 9)
+                lbDrive.Font = New System.Drawing.Font(DEFAULT_FONT, DEFAULT_FONTSIZE_9)
+                cmdCheck.Font = New System.Drawing.Font(DEFAULT_FONT, DEFAULT_FONTSIZE_9)
+                cmdCancel.Font = New System.Drawing.Font(DEFAULT_FONT, DEFAULT_FONTSIZE_9)
             Case Else
-                lbDrive.Font = New System.Drawing.Font("Tahoma", 8)
-                cmdCheck.Font = New System.Drawing.Font("Tahoma", 8)
-                cmdCancel.Font = New System.Drawing.Font("Tahoma", 8)
+                lbDrive.Font = New System.Drawing.Font(DEFAULT_FONT, DEFAULT_FONTSIZE_8)
+                cmdCheck.Font = New System.Drawing.Font(DEFAULT_FONT, DEFAULT_FONTSIZE_8)
+                cmdCancel.Font = New System.Drawing.Font(DEFAULT_FONT, DEFAULT_FONTSIZE_8)
         End Select
 
     End Sub

@@ -91,7 +91,7 @@ Public Class frmUninstall
 
 
                 ' Answering No to either prompt leaves everything untouched.
-                If MessageBox.Show(Mymsg & Chr(13) & Chr(10) & Mymsg2, MymsgTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Exit Sub
+                If MessageBox.Show(Mymsg & vbCrLf & Mymsg2, MymsgTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Exit Sub
 
                 ' The trailing backslash is dropped before quoting because a backslash right
                 ' before the closing quote would escape it on the command line. For example, E:\
@@ -140,7 +140,7 @@ Public Class frmUninstall
                 End If
 
 
-                If MessageBox.Show(Mymsg & Chr(13) & Chr(10) & Mymsg2, MymsgTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Exit Sub
+                If MessageBox.Show(Mymsg & vbCrLf & Mymsg2, MymsgTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Exit Sub
 
                 ' Each list row is matched to the first catalog entry with the same name and path.
                 ' Exit For stops the search there, whether or not the row is checked.
