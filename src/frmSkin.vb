@@ -115,24 +115,24 @@ Public Class frmSkin
     ''' A blank localized string keeps the designer text.
     ''' </summary>
     Private Sub LoadCaption()
-        'program skin  //g1
+        'program skin
         If Trim(loadastring(597)) <> "" Then
             Me.Text = loadastring(597)
         End If
 
-        'do not use skin  //g1
+        'do not use skin
         If Trim(loadastring(600)) <> "" Then
             RadioButtonNoSkin.Text = loadastring(600)
         End If
-        'use skin    //g1
+        'use skin
         If Trim(loadastring(601)) <> "" Then
             RadioButtonSkin.Text = loadastring(601)
         End If
-        'ok  //g1
+        'ok
         If Trim(loadastring(544)) <> "" Then
             cmdOK.Text = loadastring(544)
         End If
-        'cancel  //g1
+        'cancel
         If Trim(loadastring(545)) <> "" Then
             cmdCancel.Text = loadastring(545)
         End If
