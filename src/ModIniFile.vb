@@ -148,7 +148,7 @@ CheckINI_Error:
         Dim l_key As String = "Language"
         Dim valu1 As String = ""
         Dim l_file As String = Application.StartupPath & "\setting.ini"
-        Dim l_String As String = ReadINI(l_App, l_key, valu1, l_file)
+        Dim l_String As String = ReadINI(l_app, l_key, valu1, l_file)
         Return l_String
 GetLanguage_Exit:
         Exit Function

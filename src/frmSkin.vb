@@ -116,25 +116,25 @@ Public Class frmSkin
     ''' </summary>
     Private Sub LoadCaption()
         'program skin
-        If Trim(loadastring(597)) <> "" Then
-            Me.Text = loadastring(597)
+        If Trim(LoadAString(597)) <> "" Then
+            Me.Text = LoadAString(597)
         End If
 
         'do not use skin
-        If Trim(loadastring(600)) <> "" Then
-            RadioButtonNoSkin.Text = loadastring(600)
+        If Trim(LoadAString(600)) <> "" Then
+            RadioButtonNoSkin.Text = LoadAString(600)
         End If
         'use skin
-        If Trim(loadastring(601)) <> "" Then
-            RadioButtonSkin.Text = loadastring(601)
+        If Trim(LoadAString(601)) <> "" Then
+            RadioButtonSkin.Text = LoadAString(601)
         End If
         'ok
-        If Trim(loadastring(544)) <> "" Then
-            cmdOK.Text = loadastring(544)
+        If Trim(LoadAString(544)) <> "" Then
+            cmdOK.Text = LoadAString(544)
         End If
         'cancel
-        If Trim(loadastring(545)) <> "" Then
-            cmdCancel.Text = loadastring(545)
+        If Trim(LoadAString(545)) <> "" Then
+            cmdCancel.Text = LoadAString(545)
         End If
 
 
