@@ -18,19 +18,19 @@ Public Class frmSkin
         Dim strFile As String
         Dim bHasFile As Boolean
         Dim SkinFile As String
-        Dim Temp As String
-        Dim Ext As String
-        Dim Def As Object
+        Dim szSection As String
+        Dim szKey As String
+        Dim szDefault As Object
         Dim SettingFile As Object
 
-        Temp = "Skin"
-        Ext = "SkinFile"
-        Def = ""
+        szSection = "Skin"
+        szKey = "SkinFile"
+        szDefault = ""
         SettingFile = System.Windows.Forms.Application.StartupPath & "\Setting.ini"
 
         ' The value is a path relative to StartupPath, such as Skins\Xpblue.skf; it is empty when
         ' the key is absent.
-        sSkinFile = ReadINI(Temp, Ext, Def, SettingFile) 'Skins\Xpblue.ini
+        sSkinFile = ReadINI(szSection, szKey, szDefault, SettingFile)
 
         bHasFile = False
         Call LoadCaption()
@@ -78,9 +78,9 @@ Public Class frmSkin
 
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Dim sSkinFile As String
-        Dim Temp As String
-        Dim Ext As String
-        Dim Def As String
+        Dim szSection As String
+        Dim szKey As String
+        Dim szValue As String
         Dim SettingFile As Object
 
         Try
@@ -93,14 +93,14 @@ Public Class frmSkin
                 End If
                 sSkinFile = ComboBox1.Text
             End If
-            Temp = "Skin"
-            Ext = "SkinFile"
+            szSection = "Skin"
+            szKey = "SkinFile"
             ' Choosing Xpblue.skf writes Skins\Xpblue.skf. Choosing no skin writes Skins\ with no
             ' file name.
-            Def = "Skins\" & sSkinFile
+            szValue = "Skins\" & sSkinFile
             SettingFile = System.Windows.Forms.Application.StartupPath & "\Setting.ini"
 
-            Call WriteINI(Temp, Ext, Def, SettingFile)
+            Call WriteINI(szSection, szKey, szValue, SettingFile)
 
             MsgBox(LoadAString(602), MsgBoxStyle.Information) '"Please restart MelsaNor to apply the new program skin"
             Me.Close()
