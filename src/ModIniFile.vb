@@ -7,7 +7,7 @@ Module ModIniFile
     Function CheckINI() As Boolean
         On Error GoTo CheckINI_Error
         Dim l_file, l_App, l_Key, l_Value As String
-        Dim l_value1 As Object
+        Dim l_Default As Object
         CheckINI = False
         If Not FileExists(Application.StartupPath & "\setting.ini") Then
             ' File number 1 is fixed. If that number is already open elsewhere, FileOpen raises
@@ -37,99 +37,61 @@ Module ModIniFile
             l_App = "Setting"
             l_Key = "Language"
             ' An empty default makes a missing key read back as empty, which triggers the repair.
-            l_value1 = ""
+            l_Default = ""
             l_file = Application.StartupPath & "\setting.ini"
-            Dim l_langid As String = ReadINI(l_App, l_Key, l_value1, l_file)
-            If Trim(l_langid) = "" Then
-                l_App = "Setting"
-                l_Key = "Language"
+            Dim l_String As String = ReadINI(l_App, l_Key, l_Default, l_file)
+            If Trim(l_String) = "" Then
                 l_Value = "0409"
-                l_file = Application.StartupPath & "\setting.ini"
-                Dim l_bool As Boolean = WriteINI(l_App, l_Key, l_Value, l_file)
+                WriteINI(l_App, l_Key, l_Value, l_file)
             End If
             l_App = "Setting"
             l_Key = "Charset"
-            l_value1 = ""
-            l_file = Application.StartupPath & "\setting.ini"
-            l_langid = ReadINI(l_App, l_Key, l_value1, l_file)
-            If Trim(l_langid) = "" Then
-                l_App = "Setting"
-                l_Key = "Charset"
+            l_String = ReadINI(l_App, l_Key, l_Default, l_file)
+            If Trim(l_String) = "" Then
                 l_Value = "0"
-                l_file = Application.StartupPath & "\setting.ini"
-                Dim l_bool As Boolean = WriteINI(l_App, l_Key, l_Value, l_file)
+                WriteINI(l_App, l_Key, l_Value, l_file)
             End If
             l_App = "Setting"
             l_Key = "Country"
-            l_value1 = ""
-            l_file = Application.StartupPath & "\setting.ini"
-            l_langid = ReadINI(l_App, l_Key, l_value1, l_file)
-            If Trim(l_langid) = "" Then
-                l_App = "Setting"
-                l_Key = "Country"
+            l_String = ReadINI(l_App, l_Key, l_Default, l_file)
+            If Trim(l_String) = "" Then
                 l_Value = "113"
-                l_file = Application.StartupPath & "\setting.ini"
-                Dim l_bool As Boolean = WriteINI(l_App, l_Key, l_Value, l_file)
+                WriteINI(l_App, l_Key, l_Value, l_file)
             End If
             l_App = "Skin"
             l_Key = "SkinFile"
-            l_value1 = ""
-            l_file = Application.StartupPath & "\setting.ini"
-            l_langid = ReadINI(l_App, l_Key, l_value1, l_file)
-            If Trim(l_langid) = "" Then
-                l_App = "Skin"
-                l_Key = "SkinFile"
+            l_String = ReadINI(l_App, l_Key, l_Default, l_file)
+            If Trim(l_String) = "" Then
                 l_Value = "Skins\default.skf"
-                l_file = Application.StartupPath & "\setting.ini"
-                Dim l_bool As Boolean = WriteINI(l_App, l_Key, l_Value, l_file)
+                WriteINI(l_App, l_Key, l_Value, l_file)
             End If
             l_App = "LVHeader"
             l_Key = "Item2"
-            l_value1 = ""
-            l_file = Application.StartupPath & "\setting.ini"
-            l_langid = ReadINI(l_App, l_Key, l_value1, l_file)
-            If Trim(l_langid) = "" Then
-                l_App = "LVHeader"
-                l_Key = "Item2"
+            l_String = ReadINI(l_App, l_Key, l_Default, l_file)
+            If Trim(l_String) = "" Then
                 l_Value = "4454.929"
-                l_file = Application.StartupPath & "\setting.ini"
-                Dim l_bool As Boolean = WriteINI(l_App, l_Key, l_Value, l_file)
+                WriteINI(l_App, l_Key, l_Value, l_file)
             End If
             l_App = "LVHeader"
             l_Key = "Item3"
-            l_value1 = ""
-            l_file = Application.StartupPath & "\setting.ini"
-            l_langid = ReadINI(l_App, l_Key, l_value1, l_file)
-            If Trim(l_langid) = "" Then
-                l_App = "LVHeader"
-                l_Key = "Item3"
+            l_String = ReadINI(l_App, l_Key, l_Default, l_file)
+            If Trim(l_String) = "" Then
                 l_Value = "4770.142"
-                l_file = Application.StartupPath & "\setting.ini"
-                Dim l_bool As Boolean = WriteINI(l_App, l_Key, l_Value, l_file)
+                WriteINI(l_App, l_Key, l_Value, l_file)
             End If
             l_App = "LVHeader"
             l_Key = "Item4"
-            l_value1 = ""
-            l_file = Application.StartupPath & "\setting.ini"
-            l_langid = ReadINI(l_App, l_Key, l_value1, l_file)
-            If Trim(l_langid) = "" Then
-                l_App = "LVHeader"
-                l_Key = "Item4"
+            l_String = ReadINI(l_App, l_Key, l_Default, l_file)
+            If Trim(l_String) = "" Then
                 l_Value = "1140.095"
-                l_file = Application.StartupPath & "\setting.ini"
-                Dim l_bool As Boolean = WriteINI(l_App, l_Key, l_Value, l_file)
+                WriteINI(l_App, l_Key, l_Value, l_file)
             End If
             l_App = "LVHeader"
             l_Key = "Item5"
-            l_value1 = ""
-            l_file = Application.StartupPath & "\setting.ini"
-            l_langid = ReadINI(l_App, l_Key, l_value1, l_file)
-            If Trim(l_langid) = "" Then
-                l_App = "LVHeader"
-                l_Key = "Item5"
+            l_String = ReadINI(l_App, l_Key, l_Default, l_file)
+            If Trim(l_String) = "" Then
                 l_Value = "1099.843"
-                l_file = Application.StartupPath & "\setting.ini"
-                Dim l_bool As Boolean = WriteINI(l_App, l_Key, l_Value, l_file)
+                WriteINI(l_App, l_Key, l_Value, l_file)
             End If
         End If
         Return True
