@@ -108,9 +108,9 @@ CheckINI_Error:
         On Error GoTo GetLanguage_Error
         Dim l_app As String = "Setting"
         Dim l_key As String = "Language"
-        Dim valu1 As String = ""
+        Dim l_Default As String = ""
         Dim l_file As String = Application.StartupPath & "\setting.ini"
-        Dim l_String As String = ReadINI(l_app, l_key, valu1, l_file)
+        Dim l_String As String = ReadINI(l_app, l_key, l_Default, l_file)
         Return l_String
 GetLanguage_Exit:
         Exit Function
@@ -121,7 +121,6 @@ GetLanguage_Error:
         On Error GoTo SetLanguage_Error
         Dim l_app As String = "Setting"
         Dim l_key As String = "Language"
-        Dim valu1 As String = ""
         Dim l_file As String = Application.StartupPath & "\setting.ini"
         Dim l_bool As Boolean = WriteINI(l_app, l_key, lcid, l_file)
         Return l_bool
@@ -135,9 +134,9 @@ SetLanguage_Error:
         Dim l_app As String = "Setting"
         Dim l_key As String = "Charset"
         ' A missing Charset key reads as "0", the same value CheckINI writes.
-        Dim valu1 As String = "0"
+        Dim l_Default As String = "0"
         Dim l_file As String = Application.StartupPath & "\setting.ini"
-        Dim l_String As String = ReadINI(l_app, l_key, valu1, l_file)
+        Dim l_String As String = ReadINI(l_app, l_key, l_Default, l_file)
         Return l_String
 GetCharset_Exit:
         Exit Function
@@ -170,9 +169,9 @@ SetDataX_Error:
         On Error GoTo L_HandleError
         Dim l_app As String = "Setting"
         Dim l_key As String = sKey
-        Dim valu1 As String = sDefault
+        Dim l_Default As String = sDefault
         Dim l_file As String = Application.StartupPath & "\setting.ini"
-        Dim l_String As String = ReadINI(l_app, l_key, valu1, l_file)
+        Dim l_String As String = ReadINI(l_app, l_key, l_Default, l_file)
         Return l_String
 L_HandleExit:
         Exit Function
@@ -184,7 +183,6 @@ L_HandleError:
         On Error GoTo SetString_Error
         Dim l_app As String = "Setting"
         Dim l_key As String = sKey
-        Dim valu1 As String = ""
         Dim l_file As String = Application.StartupPath & "\setting.ini"
         Dim l_bool As Boolean = WriteINI(l_app, l_key, sValue, l_file)
         Return l_bool
@@ -202,19 +200,9 @@ SetString_Error:
 
             'extracts the string from the INI file 
 
-            Dim lsAppName As String
-            Dim lsKeyName As String
-            Dim lsDefault As String
-
             Dim objIniFile As New IniFile(pvsFileName)
 
-            lsAppName = psAppName           ' left to right widens
-            lsKeyName = psKeyName
-            lsDefault = pvsDefault
-
-            Dim x As String = objIniFile.GetString(lsAppName, lsKeyName, lsDefault)
-
-            ReadINI = x
+            ReadINI = objIniFile.GetString(psAppName, psKeyName, pvsDefault)
 
             objIniFile = Nothing
 
@@ -233,18 +221,10 @@ ReadINI_Exit:
             ' it untouched.
             WriteINI = False   'assume failure.
 
-            Dim lsAppName As String
-            Dim lsKeyName As String
-            Dim lsFileName As String
-            Dim lsValue As String
-
             Dim objIniFile As IniFile
 
-            lsAppName = psAppName           ' left to right widens
-            lsKeyName = psKeyName
-            lsFileName = pvsFileName
-            objIniFile = New IniFile(lsFileName)
-            objIniFile.WriteString(lsAppName, lsKeyName, psValue)
+            objIniFile = New IniFile(pvsFileName)
+            objIniFile.WriteString(psAppName, psKeyName, psValue)
             WriteINI = True
             objIniFile = Nothing
 WriteINI_Exit:
