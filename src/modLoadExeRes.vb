@@ -13,10 +13,10 @@ Module modLoadExeRes
             If FileExists(sFileName) Then
                 Dim reader As New ResXResourceReader(sFileName)
                 Dim de As DictionaryEntry
-                Dim Rereader As IDictionaryEnumerator = reader.GetEnumerator()
+                Dim ResEnum As IDictionaryEnumerator = reader.GetEnumerator()
                 Dim l_value1 As String
-                While Rereader.MoveNext
-                    de = Rereader.Current
+                While ResEnum.MoveNext
+                    de = ResEnum.Current
                     ' Keys are trimmed before comparison, so an entry named " 999 " also matches.
                     If Trim(de.Key.ToString) = "999" Then
                         l_value1 = de.Value
@@ -38,7 +38,7 @@ Module modLoadExeRes
             ll_HandleA = 0
             Dim strresname = Application.StartupPath & "\langfile" & szLangid & ".resx"
             If FileExists(strresname) Then
-                ResLangfile = New ResXResourceReader(Application.StartupPath & "\langfile" & szLangid & ".resx")
+                ResLangfile = New ResXResourceReader(strresname)
                 ll_HandleA = 1
             End If
             Exit Sub
@@ -66,10 +66,10 @@ Module modLoadExeRes
             If ll_HandleA <> 1 Then Return l_String
             Dim reader As ResXResourceReader = ResLangfile
             Dim de As DictionaryEntry
-            Dim Rereader As IDictionaryEnumerator = reader.GetEnumerator()
+            Dim ResEnum As IDictionaryEnumerator = reader.GetEnumerator()
             Dim l_value1 As String
-            While Rereader.MoveNext
-                de = Rereader.Current
+            While ResEnum.MoveNext
+                de = ResEnum.Current
                 If Trim(de.Key.ToString) = CStr(pl_ResID) Then
                     l_value1 = de.Value
                     Exit While
