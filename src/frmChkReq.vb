@@ -75,11 +75,11 @@ Public Class frmChkReq
 
             AddLV("", "", "")
 
-            Dim g_isValidUSB As String
+            Dim szValidUSB As String
             If Trim(LoadAString(596)) <> "" Then
-                g_isValidUSB = LoadAString(596)
+                szValidUSB = LoadAString(596)
             Else
-                g_isValidUSB = "Valid USB to run MelsaNor software"
+                szValidUSB = "Valid USB to run MelsaNor software"
             End If
 
             Dim szFail As String
@@ -100,9 +100,9 @@ Public Class frmChkReq
             ' Only product ID, vendor ID and serial number decide the result; brand and model may
             ' be empty. State image 1 marks fail and 0 marks pass.
             If Trim(g_Pid) = "" Or Trim(g_Vid) = "" Or Trim(g_SerialNumber) = "" Then
-                AddLV("", g_isValidUSB, szFail, 1)
+                AddLV("", szValidUSB, szFail, 1)
             Else
-                AddLV("", g_isValidUSB, szPass, 0)
+                AddLV("", szValidUSB, szPass, 0)
             End If
 
         Catch ex As Exception
