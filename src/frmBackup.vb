@@ -30,7 +30,7 @@ Public Class frmBackup
     ''' exception is swallowed and the list stays empty.
     ''' </summary>
     Private Sub BackupHist()
-        Dim I As Integer, SrNo As String, EmptySrNo As Boolean
+        Dim I As Integer, DriveRoot As String
         Dim DriveList() As String, SysSrNo() As String
         Dim sLine As String, arrLine() As String
         ListView1.Items.Clear()
@@ -43,10 +43,10 @@ Public Class frmBackup
             I = 0
             ' ------------- Get SerialNo of each drive -------------
             DriveList = System.IO.Directory.GetLogicalDrives
-            For Each SrNo In DriveList
+            For Each DriveRoot In DriveList
                 I += 1
                 ReDim Preserve SysSrNo(I)
-                SysSrNo(I) = ModGetSystem.GetSerialNumber(SrNo)
+                SysSrNo(I) = ModGetSystem.GetSerialNumber(DriveRoot)
             Next
 
             Dim SR As New System.IO.StreamReader(FILE_NAME)
@@ -57,7 +57,6 @@ Public Class frmBackup
                 ' A record needs at least three fields, serial|date|path; shorter lines are
                 ' skipped.
                 If arrLine.GetUpperBound(0) > 1 Then
-                    EmptySrNo = False
                     For I = 1 To SysSrNo.GetUpperBound(0)
                         If arrLine(0) = SysSrNo(I) Then
                             ' Records whose folder no longer exists, or whose drive is absent, are
@@ -91,13 +90,13 @@ Public Class frmBackup
     Private Sub cmdBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBackup.Click
         ' A failed copy is reported, and neither logged nor told as completed.
         On Error GoTo Error_Handling
-        Dim FolderName, FileTitle, File1 As String
+        Dim FolderName, LauncherExe, ProgFolder As String
         Dim sw As System.IO.StreamWriter
-        File1 = ModGeneral.CurrDriveLetter & ModGeneral.CurrProgFolder
-        FileTitle = ModGeneral.CurrDriveLetter & "MelsaNor Launchpad.exe"
+        ProgFolder = ModGeneral.CurrDriveLetter & ModGeneral.CurrProgFolder
+        LauncherExe = ModGeneral.CurrDriveLetter & "MelsaNor Launchpad.exe"
 
-        If ModGeneral.FolderExists(File1) = False Then
-            MsgBox(File1 & " folder not found.", MsgBoxStyle.Critical, "Error")
+        If ModGeneral.FolderExists(ProgFolder) = False Then
+            MsgBox(ProgFolder & " folder not found.", MsgBoxStyle.Critical, "Error")
             Exit Sub
         End If
         FolderBrowserDialog1.Description = LoadAString(585)
@@ -114,9 +113,9 @@ Public Class frmBackup
             ' Day and month are not zero padded (day 5, month 3 gives "_5_3_"). A second backup on
             ' the same day writes into the same folder, overwriting files.
             FolderName = FolderName & "BackupMelsaNorProgram_" & DateAndTime.Day(Now) & "_" & DateAndTime.Month(Now) & "_" & DateAndTime.Year(Now)
-            ModGetSystem.CopyDirectory(File1, FolderName & "\MelsaNorProgram", True)
-            If ModGeneral.FileExists(FileTitle) Then
-                System.IO.File.Copy(FileTitle, FolderName & "\MelsaNor Launchpad.exe", True)
+            ModGetSystem.CopyDirectory(ProgFolder, FolderName & "\MelsaNorProgram", True)
+            If ModGeneral.FileExists(LauncherExe) Then
+                System.IO.File.Copy(LauncherExe, FolderName & "\MelsaNor Launchpad.exe", True)
             End If
 
             sw = New System.IO.StreamWriter(FILE_NAME, True)
