@@ -53,7 +53,7 @@ Public Class frmUninstall
     Private Sub cmdUninstall_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdUninstall.Click
         Dim Mymsg As String, Mymsg2 As String, MymsgTitle As String
         Dim i As Integer, j As Integer, blnExist As Boolean
-        Dim TPgPath As String, szPath As String
+        Dim szDriveArg As String, szPath As String
 
         Try
 
@@ -96,16 +96,16 @@ Public Class frmUninstall
                 ' The trailing backslash is dropped before quoting because a backslash right
                 ' before the closing quote would escape it on the command line. For example, E:\
                 ' is passed as "E:".
-                TPgPath = ModGeneral.CurrDriveLetter
-                If Microsoft.VisualBasic.Right(TPgPath, 1) = "\" Then TPgPath = Microsoft.VisualBasic.Left(TPgPath, Len(ModGeneral.CurrDriveLetter) - 1)
-                TPgPath = Chr(34) & TPgPath & Chr(34)
+                szDriveArg = ModGeneral.CurrDriveLetter
+                If Microsoft.VisualBasic.Right(szDriveArg, 1) = "\" Then szDriveArg = Microsoft.VisualBasic.Left(szDriveArg, Len(ModGeneral.CurrDriveLetter) - 1)
+                szDriveArg = Chr(34) & szDriveArg & Chr(34)
 
                 ' Without the removal tool nothing is deleted and the form stays open.
                 If Not ModGeneral.FileExists(Application.StartupPath & "\RemCtMenu.exe") Then
                     MsgBox(Application.StartupPath & "\RemCtMenu.exe missing. Uninstall can't proceed.", MsgBoxStyle.Critical)
                     Exit Sub
                 End If
-                ModGeneral.FileExecute(Application.StartupPath & "\RemCtMenu.exe", TPgPath)
+                ModGeneral.FileExecute(Application.StartupPath & "\RemCtMenu.exe", szDriveArg)
 
                 ' The launcher quits right after starting the removal tool and does not wait for
                 ' it.
