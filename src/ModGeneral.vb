@@ -134,13 +134,13 @@ Module ModGeneral
     Public Function LoadResString(ByVal ID_In As Integer) As String
 
         Dim rm As System.Resources.ResourceManager
-        On Error GoTo hell
+        On Error GoTo LoadResString_Error
         rm = New System.Resources.ResourceManager("MelsaNor.MelsaNorResource", _
                                             System.Reflection.Assembly.GetExecutingAssembly())
         LoadResString = rm.GetString(ID_In)
         Exit Function
 
-hell:
+LoadResString_Error:
         LoadResString = ""
 
     End Function
@@ -225,7 +225,7 @@ hell:
             Next
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Critical)
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Function
