@@ -205,8 +205,8 @@ Public Class clsXMLLaunchpad
           l_ProgramName(l_ProgramPos) = oNode.Attributes("Name").Value
           ' Only the path is trimmed; the other three values are kept as stored.
           l_ProgramPath(l_ProgramPos) = Trim(oNode.SelectSingleNode("ProgramPath").InnerText)
-          l_ProgramAuto(l_ProgramPos) = (oNode.SelectSingleNode("AutoLaunch").InnerText)
-          l_ProgramFullPath(l_ProgramPos) = (oNode.SelectSingleNode("ProgramFullPath").InnerText)
+          l_ProgramAuto(l_ProgramPos) = oNode.SelectSingleNode("AutoLaunch").InnerText
+          l_ProgramFullPath(l_ProgramPos) = oNode.SelectSingleNode("ProgramFullPath").InnerText
           l_NeedProcessFlag(l_ProgramPos) = 0
         End If
       Next
