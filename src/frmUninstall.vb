@@ -97,7 +97,7 @@ Public Class frmUninstall
                 ' before the closing quote would escape it on the command line. For example, E:\
                 ' is passed as "E:".
                 szDriveArg = ModGeneral.CurrDriveLetter
-                If Microsoft.VisualBasic.Right(szDriveArg, 1) = "\" Then szDriveArg = Microsoft.VisualBasic.Left(szDriveArg, Len(ModGeneral.CurrDriveLetter) - 1)
+                If Microsoft.VisualBasic.Right(szDriveArg, 1) = "\" Then szDriveArg = Microsoft.VisualBasic.Left(szDriveArg, Len(szDriveArg) - 1)
                 szDriveArg = Chr(34) & szDriveArg & Chr(34)
 
                 ' Without the removal tool nothing is deleted and the form stays open.
