@@ -8,8 +8,8 @@ Module ModXML
     Public l_ProgramAuto() As String    '=db_BookmarkEvent
     Public l_ProgramFullPath() As String
     Public l_NeedProcessFlag() As Short
-    Public XMLPath As String 'as string
-    Public l_ProgramPos As Integer = 0 ' as long/integer
+    Public XMLPath As String
+    Public l_ProgramPos As Integer = 0
 
 
     Sub LoadPcVerXML()
